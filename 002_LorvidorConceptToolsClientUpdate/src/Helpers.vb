@@ -1,0 +1,29 @@
+Imports System.IO
+Imports System.Threading
+
+Public Module Helpers
+    Public Function Copy(ByVal sourceFileName As String, ByVal destFileName As String, Optional ByVal attempts As Integer = 5) As Boolean
+        Try
+            Dim destinationDirectory = Path.GetDirectoryName(destFileName)
+            If Not Directory.Exists(destinationDirectory) Then
+                Directory.CreateDirectory(destinationDirectory)
+            End If
+
+            Dim x = 0
+            Do
+                Try
+                    File.Copy(sourceFileName, destFileName, True)
+                    Exit Do
+                Catch ex As IOException
+                    x += 1
+                    If x >= attempts Then Throw
+                    Thread.Sleep(x * 1000)
+                End Try
+            Loop
+
+            Return True
+        Catch ex As Exception
+            Throw
+        End Try
+    End Function
+End Module
