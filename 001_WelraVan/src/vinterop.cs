@@ -55,6 +55,9 @@ namespace WelraVan
 		efLf = 1,
 		efNoFolding = 2
 	}
+	public enum xn_eSystemMetrics
+	{
+	}
 	[ComImport]
 	[Guid("775A3DFA-4E61-462D-A827-C6D60E38F189")]
 	[TypeLibType(TypeLibTypeFlags.FDispatchable | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FHidden)]
@@ -101,6 +104,28 @@ namespace WelraVan
 	public delegate void __xnDialogs_DialogCloseEventHandler();
 	[ComVisible(false)]
 	public delegate void __xnDialogs_WMCommandEventHandler([In] int hDlg, [In] [Out] ref int wParam, [In] [Out] ref int lParam);
+	/// <summary>
+	/// Event interface of __xnDialogs; ComEventInterface names the provider that implements it.
+	/// </summary>
+	[ComVisible(false)]
+	[ComEventInterface(typeof(__xnDialogs), typeof(__xnDialogs_EventProvider))]
+	public interface __xnDialogs_Event
+	{
+		void add_WMCommand(__xnDialogs_WMCommandEventHandler handler);
+		void remove_WMCommand(__xnDialogs_WMCommandEventHandler handler);
+		void add_InitDialog(__xnDialogs_InitDialogEventHandler handler);
+		void remove_InitDialog(__xnDialogs_InitDialogEventHandler handler);
+		void add_FileChange(__xnDialogs_FileChangeEventHandler handler);
+		void remove_FileChange(__xnDialogs_FileChangeEventHandler handler);
+		void add_FolderChange(__xnDialogs_FolderChangeEventHandler handler);
+		void remove_FolderChange(__xnDialogs_FolderChangeEventHandler handler);
+		void add_DialogOK(__xnDialogs_DialogOKEventHandler handler);
+		void remove_DialogOK(__xnDialogs_DialogOKEventHandler handler);
+		void add_TypeChange(__xnDialogs_TypeChangeEventHandler handler);
+		void remove_TypeChange(__xnDialogs_TypeChangeEventHandler handler);
+		void add_DialogClose(__xnDialogs_DialogCloseEventHandler handler);
+		void remove_DialogClose(__xnDialogs_DialogCloseEventHandler handler);
+	}
 	/// <summary>
 	/// Turns .NET add and remove calls for the seven dialog events into connection-point
 	/// subscriptions on the COM object passed to the constructor. Handlers run on whatever thread
@@ -170,7 +195,7 @@ namespace WelraVan
 						// removed. Adding the same handler twice creates two connections, and each
 						// needs its own remove. A handler that was never added leaves everything
 						// unchanged.
-						if (m_aEventSinkHelpers[i] is __xnDialogs_SinkHelper sinkHelper && sinkHelper.m_WMCommandDelegate != null && (System.Delegate)sinkHelper.m_WMCommandDelegate == handler)
+						if (m_aEventSinkHelpers[i] is __xnDialogs_SinkHelper sinkHelper && sinkHelper.m_WMCommandDelegate != null && sinkHelper.m_WMCommandDelegate.Equals(handler))
 						{
 							// The entry is dropped from the list before Unadvise, so it is gone
 							// even if Unadvise throws. The finally block still releases the lock.
@@ -228,7 +253,7 @@ namespace WelraVan
 					int count = m_aEventSinkHelpers.Count;
 					for (int i = 0; i < count; i++)
 					{
-						if (m_aEventSinkHelpers[i] is __xnDialogs_SinkHelper sinkHelper && sinkHelper.m_InitDialogDelegate != null && (System.Delegate)sinkHelper.m_InitDialogDelegate == handler)
+						if (m_aEventSinkHelpers[i] is __xnDialogs_SinkHelper sinkHelper && sinkHelper.m_InitDialogDelegate != null && sinkHelper.m_InitDialogDelegate.Equals(handler))
 						{
 							m_aEventSinkHelpers.RemoveAt(i);
 							m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
@@ -280,7 +305,7 @@ namespace WelraVan
 					int count = m_aEventSinkHelpers.Count;
 					for (int i = 0; i < count; i++)
 					{
-						if (m_aEventSinkHelpers[i] is __xnDialogs_SinkHelper sinkHelper && sinkHelper.m_FileChangeDelegate != null && (System.Delegate)sinkHelper.m_FileChangeDelegate == handler)
+						if (m_aEventSinkHelpers[i] is __xnDialogs_SinkHelper sinkHelper && sinkHelper.m_FileChangeDelegate != null && sinkHelper.m_FileChangeDelegate.Equals(handler))
 						{
 							m_aEventSinkHelpers.RemoveAt(i);
 							m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
@@ -332,7 +357,7 @@ namespace WelraVan
 					int count = m_aEventSinkHelpers.Count;
 					for (int i = 0; i < count; i++)
 					{
-						if (m_aEventSinkHelpers[i] is __xnDialogs_SinkHelper sinkHelper && sinkHelper.m_FolderChangeDelegate != null && (System.Delegate)sinkHelper.m_FolderChangeDelegate == handler)
+						if (m_aEventSinkHelpers[i] is __xnDialogs_SinkHelper sinkHelper && sinkHelper.m_FolderChangeDelegate != null && sinkHelper.m_FolderChangeDelegate.Equals(handler))
 						{
 							m_aEventSinkHelpers.RemoveAt(i);
 							m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
@@ -384,7 +409,7 @@ namespace WelraVan
 					int count = m_aEventSinkHelpers.Count;
 					for (int i = 0; i < count; i++)
 					{
-						if (m_aEventSinkHelpers[i] is __xnDialogs_SinkHelper sinkHelper && sinkHelper.m_DialogOKDelegate != null && (System.Delegate)sinkHelper.m_DialogOKDelegate == handler)
+						if (m_aEventSinkHelpers[i] is __xnDialogs_SinkHelper sinkHelper && sinkHelper.m_DialogOKDelegate != null && sinkHelper.m_DialogOKDelegate.Equals(handler))
 						{
 							m_aEventSinkHelpers.RemoveAt(i);
 							m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
@@ -436,7 +461,7 @@ namespace WelraVan
 					int count = m_aEventSinkHelpers.Count;
 					for (int i = 0; i < count; i++)
 					{
-						if (m_aEventSinkHelpers[i] is __xnDialogs_SinkHelper sinkHelper && sinkHelper.m_TypeChangeDelegate != null && (System.Delegate)sinkHelper.m_TypeChangeDelegate == handler)
+						if (m_aEventSinkHelpers[i] is __xnDialogs_SinkHelper sinkHelper && sinkHelper.m_TypeChangeDelegate != null && sinkHelper.m_TypeChangeDelegate.Equals(handler))
 						{
 							m_aEventSinkHelpers.RemoveAt(i);
 							m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
@@ -488,7 +513,7 @@ namespace WelraVan
 					int count = m_aEventSinkHelpers.Count;
 					for (int i = 0; i < count; i++)
 					{
-						if (m_aEventSinkHelpers[i] is __xnDialogs_SinkHelper sinkHelper && sinkHelper.m_DialogCloseDelegate != null && (System.Delegate)sinkHelper.m_DialogCloseDelegate == handler)
+						if (m_aEventSinkHelpers[i] is __xnDialogs_SinkHelper sinkHelper && sinkHelper.m_DialogCloseDelegate != null && sinkHelper.m_DialogCloseDelegate.Equals(handler))
 						{
 							m_aEventSinkHelpers.RemoveAt(i);
 							m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);
@@ -624,6 +649,13 @@ namespace WelraVan
 	}
 	[ComVisible(false)]
 	public delegate void __xnTimer_OnTimerEventHandler();
+	[ComVisible(false)]
+	[ComEventInterface(typeof(__xnTimer), typeof(__xnTimer_EventProvider))]
+	public interface __xnTimer_Event
+	{
+		void add_OnTimer(__xnTimer_OnTimerEventHandler handler);
+		void remove_OnTimer(__xnTimer_OnTimerEventHandler handler);
+	}
 	/// <summary>
 	/// This is the timer counterpart of the dialog event provider, with the same lock, lazy Init
 	/// and last-handler release rules.
@@ -674,7 +706,7 @@ namespace WelraVan
 					{
 						// As with the dialog events, only the first matching helper is removed.
 						// Once the last one is gone, the connection point is released.
-						if (m_aEventSinkHelpers[i] is __xnTimer_SinkHelper sinkHelper && sinkHelper.m_OnTimerDelegate != null && (System.Delegate)sinkHelper.m_OnTimerDelegate == handler)
+						if (m_aEventSinkHelpers[i] is __xnTimer_SinkHelper sinkHelper && sinkHelper.m_OnTimerDelegate != null && sinkHelper.m_OnTimerDelegate.Equals(handler))
 						{
 							m_aEventSinkHelpers.RemoveAt(i);
 							m_ConnectionPoint.Unadvise(sinkHelper.m_dwCookie);

@@ -1,0 +1,8 @@
+namespace ConceptComTimeSurvey {
+    
+    
+    public enum xn_eTimeSurveyModes {
+        
+        eSurveyModeProduction,
+    }
+}
