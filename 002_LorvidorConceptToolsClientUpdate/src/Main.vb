@@ -72,6 +72,8 @@ Public Class Main
                 Do
                     Try
                         runningProcess = Process.GetProcessById(_pid)
+                        processNotFound = runningProcess.HasExited
+                        If processNotFound Then Exit Do
 
                         attempts += 1
                         If attempts > 5 Then Exit Do
@@ -183,6 +185,9 @@ Public Class Main
     Private Sub Main_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
         If e.CloseReason <> CloseReason.ApplicationExitCall Then
             _cancelUpdate = True
+        Else
+            RemoveHandler FormClosed, AddressOf Main_FormClosed
+            Main_FormClosed(sender, New FormClosedEventArgs(e.CloseReason))
         End If
     End Sub
 
