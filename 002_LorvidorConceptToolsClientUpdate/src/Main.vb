@@ -87,6 +87,7 @@ Public Class Main
                 If processNotFound Then Exit Do
 
                 If MessageBox.Show(Me, Resource(1, runningProcess.ProcessName), Text, MessageBoxButtons.OKCancel, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1) = DialogResult.Cancel Then
+                    _cancelUpdate = True
                     Application.Exit()
                     Exit Sub
                 End If

@@ -155,6 +155,7 @@ Public Class UpdaterTests
         End Using
 
         Assert.Equal("old", File.ReadAllText(a))
+        Assert.False(File.Exists(_started))
     End Sub
 
     <Fact>
