@@ -203,7 +203,8 @@ Public Class Main
             Try
                 ' Rollback
                 For Each fileName In _rollbackFiles
-                    Copy(Path.Combine(_rollbackPath, GetRelativePath(fileName, _rootPath)), fileName)
+                    Dim rollbackFileName = Path.Combine(_rollbackPath, GetRelativePath(fileName, _rootPath))
+                    If File.Exists(rollbackFileName) Then Copy(rollbackFileName, fileName)
                 Next
             Catch ex As Exception
                 MessageBox.Show(Me, Resource(7), Text, MessageBoxButtons.OK, MessageBoxIcon.Error, MessageBoxDefaultButton.Button1)
