@@ -177,10 +177,10 @@ Public Class UpdaterTests
 
     <Fact>
     Public Sub CancelAfterAFailedDownloadRestoresTheReplacedFiles()
-        Dim added = Path.Combine(_folder, "added.dll")
+        Dim source = ClientFile("a.new", "new")
         Dim a = ClientFile("a.dll", "old")
         Dim b = ClientFile("b.dll", "old")
-        WriteInfo($"{ClientFile("a.new", "new")}>{added}>{LastWriteTime.Ticks}", $"{Path.Combine(_folder, "a.new")}>{a}>{LastWriteTime.Ticks}", $"{Path.Combine(_folder, "missing")}>{b}>{LastWriteTime.Ticks}")
+        WriteInfo($"{source}>{Path.Combine(_folder, "added.dll")}>{LastWriteTime.Ticks}", $"{source}>{a}>{LastWriteTime.Ticks}", $"{Path.Combine(_folder, "missing")}>{b}>{LastWriteTime.Ticks}")
 
         Dim updater = Start("")
         Press("Return")
