@@ -5,11 +5,10 @@ namespace WelraVan
   using System.Runtime.InteropServices;
   
   /// <summary>
-  /// TypeLibType 4304 sets the Dispatchable, Dual and Nonextensible flags, so calls can be bound
-  /// through the vtable in the order declared here. Reordering or removing members would shift
-  /// every later slot.
+  /// The Dual flag lets calls be bound through the vtable in the order declared here. Reordering
+  /// or removing members would shift every later slot.
   /// </summary>
-  [TypeLibType(((short)(4304))), Guid("CBB068EA-0F82-4D74-922B-857DE63EDD0D")]
+  [TypeLibType(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDispatchable), Guid("CBB068EA-0F82-4D74-922B-857DE63EDD0D")]
   [ComImport]
   public interface _xnGuiXP
   {
@@ -73,7 +72,7 @@ namespace WelraVan
     void xnUnlockWindow();
   }
 
-  [TypeLibType(((short)(4304))), Guid("C9354C32-26CA-4105-8F09-68A949DC03C0")]
+  [TypeLibType(TypeLibTypeFlags.FHidden | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDispatchable), Guid("C9354C32-26CA-4105-8F09-68A949DC03C0")]
   [ComImport()]
   public interface _xnMD5
   {
