@@ -141,7 +141,7 @@ namespace WelraVan
 			IConnectionPoint ppCP = null;
 			// This IID identifies the source interface whose connection point is requested from
 			// the container.
-			Guid riid = new Guid(new byte[] { 250, 61, 90, 119, 97, 78, 0x2d, 70, 0xa8, 0x27, 0xc6, 0xd6, 14, 0x38, 0xf1, 0x89 });
+			Guid riid = typeof(__xnDialogs).GUID;
 			// Init runs lazily on the first add, while the caller holds the lock. It also
 			// recreates the list, so helpers from an earlier, fully released connection never
 			// carry over.
@@ -668,7 +668,7 @@ namespace WelraVan
 		private void Init()
 		{
 			IConnectionPoint ppCP = null;
-			Guid riid = new Guid(new byte[] { 0xf1, 0x2e, 0x8e, 0xb3, 0x6a, 0x31, 80, 0x49, 0xa7, 0xa6, 0x8d, 0xfb, 0x38, 100, 13, 0x26 });
+			Guid riid = typeof(__xnTimer).GUID;
 			m_ConnectionPointContainer.FindConnectionPoint(ref riid, out ppCP);
 			m_ConnectionPoint = ppCP;
 			m_aEventSinkHelpers = new System.Collections.ArrayList();

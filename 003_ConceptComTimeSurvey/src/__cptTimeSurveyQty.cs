@@ -5,8 +5,8 @@ namespace ConceptComTimeSurvey {
     
     
     /// <summary>
-    /// Source (event) interface, dispatch only. Its GUID must match the one the event provider
-    /// looks up.
+    /// Source (event) interface, dispatch only. The event provider looks up the connection point
+    /// by its GUID.
     /// </summary>
     [ComImport()]
     [InterfaceType(ComInterfaceType.InterfaceIsIDispatch)]

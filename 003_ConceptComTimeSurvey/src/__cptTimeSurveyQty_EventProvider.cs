@@ -26,7 +26,7 @@ namespace ConceptComTimeSurvey {
         /// </summary>
         private void Init() {
             IConnectionPoint connectionPoint = null;
-            Guid eventsGuid = new Guid("E18D109E-7857-4F5C-BC6D-9A479FEA5CB6");
+            Guid eventsGuid = typeof(__cptTimeSurveyQty).GUID;
             m_ConnectionPointContainer.FindConnectionPoint(ref eventsGuid, out connectionPoint);
             m_ConnectionPoint = connectionPoint;
             m_aEventSinkHelpers = new ArrayList();
