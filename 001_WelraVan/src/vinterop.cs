@@ -138,15 +138,13 @@ namespace WelraVan
 		private IConnectionPoint m_ConnectionPoint;
 		private void Init()
 		{
-			IConnectionPoint ppCP = null;
 			// This IID identifies the source interface whose connection point is requested from
 			// the container.
 			Guid riid = typeof(__xnDialogs).GUID;
 			// Init runs lazily on the first add, while the caller holds the lock. It also
 			// recreates the list, so helpers from an earlier, fully released connection never
 			// carry over.
-			m_ConnectionPointContainer.FindConnectionPoint(ref riid, out ppCP);
-			m_ConnectionPoint = ppCP;
+			m_ConnectionPointContainer.FindConnectionPoint(ref riid, out m_ConnectionPoint);
 			m_aEventSinkHelpers = new System.Collections.ArrayList();
 		}
 		public void add_WMCommand(__xnDialogs_WMCommandEventHandler handler)
@@ -164,13 +162,10 @@ namespace WelraVan
 				// handlers are already attached. This is what lets remove unadvise exactly one
 				// subscription.
 				__xnDialogs_SinkHelper sinkHelper = new __xnDialogs_SinkHelper();
-				int pdwCookie = 0;
-				// The cookie and delegate are stored only after Advise returns. If Advise throws,
-				// no helper is added to the list.
-				m_ConnectionPoint.Advise(sinkHelper, out pdwCookie);
-				// This cookie is the only key Unadvise accepts, so it must be kept with the helper
-				// that was advised.
-				sinkHelper.m_dwCookie = pdwCookie;
+				// The delegate is stored only after Advise returns. If Advise throws, no helper is
+				// added to the list. The cookie is the only key Unadvise accepts, so it is kept
+				// with the helper that was advised.
+				m_ConnectionPoint.Advise(sinkHelper, out sinkHelper.m_dwCookie);
 				sinkHelper.m_WMCommandDelegate = handler;
 				m_aEventSinkHelpers.Add(sinkHelper);
 			}
@@ -232,9 +227,7 @@ namespace WelraVan
 					Init();
 				}
 				__xnDialogs_SinkHelper sinkHelper = new __xnDialogs_SinkHelper();
-				int pdwCookie = 0;
-				m_ConnectionPoint.Advise(sinkHelper, out pdwCookie);
-				sinkHelper.m_dwCookie = pdwCookie;
+				m_ConnectionPoint.Advise(sinkHelper, out sinkHelper.m_dwCookie);
 				sinkHelper.m_InitDialogDelegate = handler;
 				m_aEventSinkHelpers.Add(sinkHelper);
 			}
@@ -284,9 +277,7 @@ namespace WelraVan
 					Init();
 				}
 				__xnDialogs_SinkHelper sinkHelper = new __xnDialogs_SinkHelper();
-				int pdwCookie = 0;
-				m_ConnectionPoint.Advise(sinkHelper, out pdwCookie);
-				sinkHelper.m_dwCookie = pdwCookie;
+				m_ConnectionPoint.Advise(sinkHelper, out sinkHelper.m_dwCookie);
 				sinkHelper.m_FileChangeDelegate = handler;
 				m_aEventSinkHelpers.Add(sinkHelper);
 			}
@@ -336,9 +327,7 @@ namespace WelraVan
 					Init();
 				}
 				__xnDialogs_SinkHelper sinkHelper = new __xnDialogs_SinkHelper();
-				int pdwCookie = 0;
-				m_ConnectionPoint.Advise(sinkHelper, out pdwCookie);
-				sinkHelper.m_dwCookie = pdwCookie;
+				m_ConnectionPoint.Advise(sinkHelper, out sinkHelper.m_dwCookie);
 				sinkHelper.m_FolderChangeDelegate = handler;
 				m_aEventSinkHelpers.Add(sinkHelper);
 			}
@@ -388,9 +377,7 @@ namespace WelraVan
 					Init();
 				}
 				__xnDialogs_SinkHelper sinkHelper = new __xnDialogs_SinkHelper();
-				int pdwCookie = 0;
-				m_ConnectionPoint.Advise(sinkHelper, out pdwCookie);
-				sinkHelper.m_dwCookie = pdwCookie;
+				m_ConnectionPoint.Advise(sinkHelper, out sinkHelper.m_dwCookie);
 				sinkHelper.m_DialogOKDelegate = handler;
 				m_aEventSinkHelpers.Add(sinkHelper);
 			}
@@ -440,9 +427,7 @@ namespace WelraVan
 					Init();
 				}
 				__xnDialogs_SinkHelper sinkHelper = new __xnDialogs_SinkHelper();
-				int pdwCookie = 0;
-				m_ConnectionPoint.Advise(sinkHelper, out pdwCookie);
-				sinkHelper.m_dwCookie = pdwCookie;
+				m_ConnectionPoint.Advise(sinkHelper, out sinkHelper.m_dwCookie);
 				sinkHelper.m_TypeChangeDelegate = handler;
 				m_aEventSinkHelpers.Add(sinkHelper);
 			}
@@ -492,9 +477,7 @@ namespace WelraVan
 					Init();
 				}
 				__xnDialogs_SinkHelper sinkHelper = new __xnDialogs_SinkHelper();
-				int pdwCookie = 0;
-				m_ConnectionPoint.Advise(sinkHelper, out pdwCookie);
-				sinkHelper.m_dwCookie = pdwCookie;
+				m_ConnectionPoint.Advise(sinkHelper, out sinkHelper.m_dwCookie);
 				sinkHelper.m_DialogCloseDelegate = handler;
 				m_aEventSinkHelpers.Add(sinkHelper);
 			}
@@ -564,8 +547,8 @@ namespace WelraVan
 		public __xnDialogs_TypeChangeEventHandler m_TypeChangeDelegate;
 		public __xnDialogs_DialogCloseEventHandler m_DialogCloseDelegate;
 		/// <summary>
-		/// This holds the Advise cookie, written by the event provider after a successful Advise.
-		/// It stays 0 until then.
+		/// This holds the cookie that Advise hands back to the event provider. It stays 0 until
+		/// then.
 		/// </summary>
 		public int m_dwCookie;
 		/// <summary>
@@ -667,10 +650,8 @@ namespace WelraVan
 		private IConnectionPoint m_ConnectionPoint;
 		private void Init()
 		{
-			IConnectionPoint ppCP = null;
 			Guid riid = typeof(__xnTimer).GUID;
-			m_ConnectionPointContainer.FindConnectionPoint(ref riid, out ppCP);
-			m_ConnectionPoint = ppCP;
+			m_ConnectionPointContainer.FindConnectionPoint(ref riid, out m_ConnectionPoint);
 			m_aEventSinkHelpers = new System.Collections.ArrayList();
 		}
 		public void add_OnTimer(__xnTimer_OnTimerEventHandler handler)
@@ -683,9 +664,7 @@ namespace WelraVan
 					Init();
 				}
 				__xnTimer_SinkHelper sinkHelper = new __xnTimer_SinkHelper();
-				int pdwCookie = 0;
-				m_ConnectionPoint.Advise(sinkHelper, out pdwCookie);
-				sinkHelper.m_dwCookie = pdwCookie;
+				m_ConnectionPoint.Advise(sinkHelper, out sinkHelper.m_dwCookie);
 				sinkHelper.m_OnTimerDelegate = handler;
 				m_aEventSinkHelpers.Add(sinkHelper);
 			}

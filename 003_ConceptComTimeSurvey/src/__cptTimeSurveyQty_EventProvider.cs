@@ -25,10 +25,8 @@ namespace ConceptComTimeSurvey {
         /// someone listens.
         /// </summary>
         private void Init() {
-            IConnectionPoint connectionPoint = null;
             Guid eventsGuid = typeof(__cptTimeSurveyQty).GUID;
-            m_ConnectionPointContainer.FindConnectionPoint(ref eventsGuid, out connectionPoint);
-            m_ConnectionPoint = connectionPoint;
+            m_ConnectionPointContainer.FindConnectionPoint(ref eventsGuid, out m_ConnectionPoint);
             m_aEventSinkHelpers = new ArrayList();
         }
         
@@ -45,11 +43,9 @@ namespace ConceptComTimeSurvey {
                         Init();
                     }
                     __cptTimeSurveyQty_SinkHelper sinkHelper = new __cptTimeSurveyQty_SinkHelper();
-                    int cookie = 0;
                     // The cookie is stored before the delegate is set. Events that arrive during
                     // Advise see a null delegate and are dropped.
-                    m_ConnectionPoint.Advise(sinkHelper, out cookie);
-                    sinkHelper.m_dwCookie = cookie;
+                    m_ConnectionPoint.Advise(sinkHelper, out sinkHelper.m_dwCookie);
                     sinkHelper.m_ChangeRilRightDelegate = value;
                     m_aEventSinkHelpers.Add(sinkHelper);
                 }
