@@ -205,7 +205,6 @@ namespace WelraVan
 								Marshal.ReleaseComObject(m_ConnectionPoint);
 								m_ConnectionPoint = null;
 								m_aEventSinkHelpers = null;
-								break;
 							}
 							break;
 						}
@@ -255,7 +254,6 @@ namespace WelraVan
 								Marshal.ReleaseComObject(m_ConnectionPoint);
 								m_ConnectionPoint = null;
 								m_aEventSinkHelpers = null;
-								break;
 							}
 							break;
 						}
@@ -305,7 +303,6 @@ namespace WelraVan
 								Marshal.ReleaseComObject(m_ConnectionPoint);
 								m_ConnectionPoint = null;
 								m_aEventSinkHelpers = null;
-								break;
 							}
 							break;
 						}
@@ -355,7 +352,6 @@ namespace WelraVan
 								Marshal.ReleaseComObject(m_ConnectionPoint);
 								m_ConnectionPoint = null;
 								m_aEventSinkHelpers = null;
-								break;
 							}
 							break;
 						}
@@ -405,7 +401,6 @@ namespace WelraVan
 								Marshal.ReleaseComObject(m_ConnectionPoint);
 								m_ConnectionPoint = null;
 								m_aEventSinkHelpers = null;
-								break;
 							}
 							break;
 						}
@@ -455,7 +450,6 @@ namespace WelraVan
 								Marshal.ReleaseComObject(m_ConnectionPoint);
 								m_ConnectionPoint = null;
 								m_aEventSinkHelpers = null;
-								break;
 							}
 							break;
 						}
@@ -505,7 +499,6 @@ namespace WelraVan
 								Marshal.ReleaseComObject(m_ConnectionPoint);
 								m_ConnectionPoint = null;
 								m_aEventSinkHelpers = null;
-								break;
 							}
 							break;
 						}
@@ -694,7 +687,6 @@ namespace WelraVan
 								Marshal.ReleaseComObject(m_ConnectionPoint);
 								m_ConnectionPoint = null;
 								m_aEventSinkHelpers = null;
-								break;
 							}
 							break;
 						}
