@@ -9,15 +9,15 @@ Public Module Helpers
                 Directory.CreateDirectory(destinationDirectory)
             End If
 
-            Dim x = 0
+            Dim attempt = 0
             Do
                 Try
                     File.Copy(sourceFileName, destFileName, True)
                     Exit Do
                 Catch ex As IOException
-                    x += 1
-                    If x >= attempts Then Throw
-                    Thread.Sleep(x * 1000)
+                    attempt += 1
+                    If attempt >= attempts Then Throw
+                    Thread.Sleep(attempt * 1000)
                 End Try
             Loop
 

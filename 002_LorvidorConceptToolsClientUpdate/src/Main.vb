@@ -94,18 +94,18 @@ Public Class Main
             Loop While Not processNotFound
         End If
 
-        Dim _path As String = If(_rootPathCommandLine, IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location))
+        Dim updatePath As String = If(_rootPathCommandLine, Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location))
 
         Dim filesInfo As IEnumerable(Of String)
         Try
-            filesInfo = File.ReadAllLines(Path.Combine(_path, "clientupdate.info"))
+            filesInfo = File.ReadAllLines(Path.Combine(updatePath, "clientupdate.info"))
         Catch ex As Exception
             MessageBox.Show(Resource(4), Text, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Application.Exit()
             Exit Sub
         End Try
 
-        _rootPath = Path.Combine(_path, "..")
+        _rootPath = Path.Combine(updatePath, "..")
 
         ProgressBar.Minimum = 0
         ProgressBar.Maximum = filesInfo.Count + 1
@@ -115,7 +115,7 @@ Public Class Main
             ProgressLabel.Text = Resource(6)
             Application.DoEvents()
 
-            _rollbackPath = Path.Combine(_path, "_rollback")
+            _rollbackPath = Path.Combine(updatePath, "_rollback")
 
             Try
                 Directory.Delete(_rollbackPath, True)
