@@ -13,7 +13,6 @@ namespace WelraVan
   public interface _xnGuiXP
   {
     
-    // Methods:
     [return: MarshalAs(UnmanagedType.BStr)]
     [MethodImpl(MethodImplOptions.InternalCall), DispId(1610809344)]
     string xnWhoCreatedMe();
@@ -77,7 +76,6 @@ namespace WelraVan
   public interface _xnMD5
   {
     
-    // Methods:
     [return: MarshalAs(UnmanagedType.BStr)]
     [MethodImpl(MethodImplOptions.InternalCall), DispId(1610809360)]
     string xnMD5([In()][Out()][MarshalAs(UnmanagedType.BStr)] ref string sValue);
